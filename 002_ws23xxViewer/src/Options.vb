@@ -8,7 +8,7 @@ Public Class Options
             COM2.Checked = False
             COM3.Checked = False
             COM4.Checked = False
-            My.Forms.ws23xxViewer.m_oWeather.CommPort = com.brabetra.weather.ws23xx.COMM_PORT.COMM1
+            My.Forms.ws23xxViewer.m_oWeather.CommPort = com.brabetra.weather.ws23xx.COMM_PORT.COM1
         End If
     End Sub
 
@@ -17,7 +17,7 @@ Public Class Options
             COM1.Checked = False
             COM3.Checked = False
             COM4.Checked = False
-            My.Forms.ws23xxViewer.m_oWeather.CommPort = com.brabetra.weather.ws23xx.COMM_PORT.COMM2
+            My.Forms.ws23xxViewer.m_oWeather.CommPort = com.brabetra.weather.ws23xx.COMM_PORT.COM2
         End If
     End Sub
 
@@ -26,7 +26,7 @@ Public Class Options
             COM2.Checked = False
             COM1.Checked = False
             COM4.Checked = False
-            My.Forms.ws23xxViewer.m_oWeather.CommPort = com.brabetra.weather.ws23xx.COMM_PORT.COMM3
+            My.Forms.ws23xxViewer.m_oWeather.CommPort = com.brabetra.weather.ws23xx.COMM_PORT.COM3
         End If
     End Sub
 
@@ -35,7 +35,7 @@ Public Class Options
             COM2.Checked = False
             COM3.Checked = False
             COM1.Checked = False
-            My.Forms.ws23xxViewer.m_oWeather.CommPort = com.brabetra.weather.ws23xx.COMM_PORT.COMM4
+            My.Forms.ws23xxViewer.m_oWeather.CommPort = com.brabetra.weather.ws23xx.COMM_PORT.COM4
         End If
     End Sub
 

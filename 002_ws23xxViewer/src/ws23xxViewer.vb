@@ -69,13 +69,13 @@ Friend Class ws23xxViewer
                 st = .WeatherStationStatus
 
                 Select Case st.TransmitterToStationConnectionType
-                    Case WEATHER_CONNECTION_TYPE.CABLE
+                    Case WEATHER_CONNECTION_TYPE.CONNECTION_TYPE_CABLE
                         UpdateList("Station connection type: Cable")
-                    Case WEATHER_CONNECTION_TYPE.WIRELESS
+                    Case WEATHER_CONNECTION_TYPE.CONNECTION_TYPE_WIRELESS
                         UpdateList("Station connection type: Wireless")
-                    Case WEATHER_CONNECTION_TYPE.UNKNOWN
+                    Case WEATHER_CONNECTION_TYPE.CONNECTION_TYPE_UNKNOWN
                         UpdateList("Station connection type: Unknown")
-                    Case WEATHER_CONNECTION_TYPE.CONNECTION_NOT_CONNECTED
+                    Case WEATHER_CONNECTION_TYPE.CONNECTION_TYPE_NOT_CONNECTED
                         UpdateList("Station connection type: Not Connected")
                 End Select
 
@@ -192,12 +192,12 @@ Friend Class ws23xxViewer
             Button2Enabled(True)
 
             ' A setting of zero or less turns uploading off.
-            If CDbl(My.Settings.Item("UpdateInterval")) > 0 Then
+            If CDbl(My.Settings.Item("UploadInterval")) > 0 Then
 
-                ' Uploads at most once per UpdateInterval minutes. m_dLastwuUpdate starts at Now,
+                ' Uploads at most once per UploadInterval minutes. m_dLastwuUpdate starts at Now,
                 ' so with an interval of 10 the first upload comes at least 10 minutes after
                 ' launch. The timestamp moves forward whether or not the upload succeeds.
-                If m_dLastwuUpdate.AddMinutes(CDbl(My.Settings.Item("UpdateInterval"))) < Now Then
+                If m_dLastwuUpdate.AddMinutes(CDbl(My.Settings.Item("UploadInterval"))) < Now Then
                     Dim t As New System.Threading.Thread(AddressOf SendWeatherUndergroundData)
                     t.Start()
                     m_dLastwuUpdate = Now()
@@ -262,7 +262,7 @@ Friend Class ws23xxViewer
         Try
             ' Sends the read command on the UI thread. A failure returns before any button is
             ' disabled or a thread is started.
-            m_oWeather.WeatherCommand(WEATHER_COMMAND.READ_STATION_DATA)
+            m_oWeather.WeatherCommand(WEATHER_COMMAND.COMMAND_STATION_STATUS)
         Catch ex As Exception
             MsgBox("There was a problem connecting to the Weather Station" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "ws23xx Viewer")
             Exit Sub
@@ -465,7 +465,7 @@ Friend Class ws23xxViewer
         ' Disabling and re-enabling Timer1 around the clear restarts its countdown from the
         ' current Interval.
         Timer1.Enabled = False
-        m_oWeather.ClearInsideTempMinMax(WEATHER_VALUES_TO_CLEAR.MIN_MAX)
+        m_oWeather.ClearInsideTempMinMax(WEATHER_VALUES_TO_CLEAR.WEATHER_TYPE_MIN_AND_MAX)
         Timer1.Enabled = True
 
         Command1.Enabled = True
@@ -482,7 +482,7 @@ Friend Class ws23xxViewer
         Command4.Enabled = False
 
         Timer1.Enabled = False
-        m_oWeather.ClearOutsideTempMinMax(WEATHER_VALUES_TO_CLEAR.MIN_MAX)
+        m_oWeather.ClearOutsideTempMinMax(WEATHER_VALUES_TO_CLEAR.WEATHER_TYPE_MIN_AND_MAX)
         Timer1.Enabled = True
 
         Command1.Enabled = True
@@ -498,7 +498,7 @@ Friend Class ws23xxViewer
         Command4.Enabled = False
 
         Timer1.Enabled = False
-        m_oWeather.ClearWindChillMinMax(WEATHER_VALUES_TO_CLEAR.MIN_MAX)
+        m_oWeather.ClearWindChillMinMax(WEATHER_VALUES_TO_CLEAR.WEATHER_TYPE_MIN_AND_MAX)
         Timer1.Enabled = True
 
         Command1.Enabled = True
@@ -514,7 +514,7 @@ Friend Class ws23xxViewer
         Command4.Enabled = False
 
         Timer1.Enabled = False
-        m_oWeather.ClearDewPointMinMax(WEATHER_VALUES_TO_CLEAR.MIN_MAX)
+        m_oWeather.ClearDewPointMinMax(WEATHER_VALUES_TO_CLEAR.WEATHER_TYPE_MIN_AND_MAX)
         Timer1.Enabled = True
 
         Command1.Enabled = True
