@@ -202,12 +202,12 @@ Public Class WeatherConnector
             Case WEATHER_COMMAND.COMMAND_CLEAR_WIND_CHILL_MIN
                 Dim strData() As String = WeatherCommand(WEATHER_COMMAND.COMMAND_WIND_CHILL)
                 Dim strDataCoded As String = BinaryDataCoding(CSng(CShort(strData(0)) + 0.1))
-                Return strData
+                Return SendCommand(iCommand, , strDataCoded)
 
             Case WEATHER_COMMAND.COMMAND_CLEAR_WIND_CHILL_MAX
                 Dim strData() As String = WeatherCommand(WEATHER_COMMAND.COMMAND_WIND_CHILL)
                 Dim strDataCoded As String = BinaryDataCoding(CSng(CShort(strData(0)) - 0.1))
-                Return strData
+                Return SendCommand(iCommand, , strDataCoded)
             Case WEATHER_COMMAND.COMMAND_DEW_POINT
                 Dim strData() As String = SendCommand(iCommand, 7)
                 Dim strTemp As String
