@@ -552,7 +552,7 @@ Friend Class ws23xxViewer
         ' Reads wind, ot, wb and dp as the last UpdateForecast left them. The dateutc parts are
         ' not zero-padded, so 9:05:03 UTC is sent as 9:5:3. Clouds is empty when the forecast is
         ' exactly "Clear" and OVC otherwise.
-        url = "https://weatherstation.wunderground.com/weatherstation/updateweatherstation.php" & _
+        url = My.Settings.Item("UploadUrl").ToString & _
             "?action=updateraw&ID=" & Uri.EscapeDataString(My.Settings.Item("StationId").ToString) & _
             "&PASSWORD=" & Uri.EscapeDataString(My.Settings.Item("Password").ToString) & _
             "&softwaretype=ws23xxviewer&dateutc=" & dtime.ToUniversalTime.Year & "-" & dtime.ToUniversalTime.Month & "-" & dtime.ToUniversalTime.Day & " " & dtime.ToUniversalTime.Hour & ":" & dtime.ToUniversalTime.Minute & ":" & dtime.ToUniversalTime.Second & _

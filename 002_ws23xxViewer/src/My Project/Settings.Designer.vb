@@ -87,6 +87,15 @@ Namespace My
                 Me("UploadInterval") = value
             End Set
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://weatherstation.wunderground.com/weatherstation/updateweatherstation.php")> _
+        Public ReadOnly Property UploadUrl() As String
+            Get
+                Return CType(Me("UploadUrl"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
