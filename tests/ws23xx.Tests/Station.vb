@@ -1,0 +1,39 @@
+''' <summary>
+''' Runs the station stand-in on a port link in the test host's working folder, with the sample
+''' memory and, where given, lines that overwrite parts of it.
+''' </summary>
+Public Class Station
+    Implements IDisposable
+
+    Private ReadOnly m_oProcess As Process
+
+    Public Sub New(ByVal strPort As String, ByVal ParamArray strLines() As String)
+        Dim strMemory As String = IO.Path.GetFullPath(strPort & "-memory.txt")
+        IO.File.WriteAllLines(strMemory, IO.File.ReadAllLines("sample-memory.txt").Concat(strLines))
+        Dim oStart As New ProcessStartInfo("mono", "ws2300station.exe """ & strMemory & """ " & strPort)
+        oStart.UseShellExecute = False
+        oStart.RedirectStandardOutput = True
+        m_oProcess = Process.Start(oStart)
+        ' The stand-in prints its first line once the link stands.
+        m_oProcess.StandardOutput.ReadLine()
+    End Sub
+
+    ''' <summary>
+    ''' Stops the stand-in without ending it: the link stays, and nothing answers.
+    ''' </summary>
+    Public Sub Silence()
+        Process.Start("kill", "-STOP " & m_oProcess.Id).WaitForExit()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_oProcess.Kill()
+        m_oProcess.WaitForExit()
+    End Sub
+End Class
+
+Public Class StationOnCom2
+    Inherits Station
+    Public Sub New()
+        MyBase.New("COM2")
+    End Sub
+End Class

@@ -1,0 +1,58 @@
+''' <summary>
+''' Runs the viewer as the program does, through My.Application on a thread of its own, against
+''' the station stand-in on COM1, with ConnectOnStart "True" so the load starts polling.
+''' </summary>
+Public Class Viewer
+    Implements IDisposable
+
+    Public ReadOnly Station As New Station("COM1")
+    Friend ReadOnly Form As ws23xxViewer.ws23xxViewer
+    ''' <summary>
+    ''' Button2's text and Timer1's state right after the load, before polling is stopped for
+    ''' the tests.
+    ''' </summary>
+    Public ReadOnly PollingAtLoad As Object()
+
+    Public Sub New()
+        Dim oSettings = ws23xxViewer.My.MySettings.Default
+        oSettings("COMPort") = "1"
+        oSettings("ConnectOnStart") = "True"
+        oSettings("UploadInterval") = "0"
+        Dim oThread As New Threading.Thread(Sub() ws23xxViewer.My.MyProject.Application.Run(New String() {}))
+        oThread.IsBackground = True
+        oThread.SetApartmentState(Threading.ApartmentState.STA)
+        oThread.Start()
+        WaitFor(Function() Application.OpenForms.OfType(Of ws23xxViewer.ws23xxViewer).Any())
+        Form = Application.OpenForms.OfType(Of ws23xxViewer.ws23xxViewer).First()
+        WaitFor(Function() Form.InvokeRequired AndAlso OnUi(Function() Form.Visible))
+        PollingAtLoad = OnUi(Function() New Object() {Form.Button2.Text, Form.Timer1.Enabled})
+        OnUi(Sub() Form.Button2.PerformClick())
+    End Sub
+
+    Public Function OnUi(Of T)(ByVal f As Func(Of T)) As T
+        Return Form.Invoke(f)
+    End Function
+
+    Public Sub OnUi(ByVal a As Action)
+        Form.Invoke(a)
+    End Sub
+
+    ''' <summary>
+    ''' The open form of the type given, looked up on the viewer's thread; Nothing when none shows.
+    ''' </summary>
+    Public Function Shown(Of T As Form)() As T
+        Return OnUi(Function() Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible))
+    End Function
+
+    Public Shared Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal iSeconds As Integer = 60)
+        Dim dtmEnd As Date = Now.AddSeconds(iSeconds)
+        Do Until condition()
+            If Now > dtmEnd Then Throw New TimeoutException()
+            Threading.Thread.Sleep(100)
+        Loop
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Station.Dispose()
+    End Sub
+End Class
