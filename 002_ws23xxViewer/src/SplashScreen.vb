@@ -1,11 +1,12 @@
 ''' <summary>
-''' Every dismissal hides the form rather than closing it, so it stays undisposed and can be shown
-''' again.
+''' Every dismissal closes the dialog. Closing a form shown with ShowDialog hides it without
+''' disposing it, so it can be shown again; under Mono, hiding it alone ends ShowDialog but leaves
+''' the main window disabled.
 ''' </summary>
 Public NotInheritable Class SplashScreen
 
     Private Sub SplashScreen_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-      Me.Hide()
+      Me.Close()
     End Sub
 
 
@@ -30,27 +31,27 @@ Public NotInheritable Class SplashScreen
     End Sub
 
     Private Sub ApplicationTitle_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ApplicationTitle.Click
-      Me.Hide()
+      Me.Close()
     End Sub
 
     Private Sub DetailsLayoutPanel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DetailsLayoutPanel.Click
-      Me.Hide()
+      Me.Close()
     End Sub
 
     Private Sub Version_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Version.Click
-      Me.Hide()
+      Me.Close()
     End Sub
 
     Private Sub Copyright_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Copyright.Click
-      Me.Hide()
+      Me.Close()
     End Sub
 
     ''' <summary>
     ''' A click on a child control is not passed on to its parent, so every label and panel covering
-    ''' the window needs its own Hide handler, and so will any control added over the picture.
+    ''' the window needs its own Close handler, and so will any control added over the picture.
     ''' </summary>
     Private Sub MainLayoutPanel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MainLayoutPanel.Click
-      Me.Hide()
+      Me.Close()
 
 
     End Sub

@@ -45,13 +45,15 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Public Sub AboutShowsTitleAndVersion()
+    Public Sub AboutShowsTitleAndVersionAndCloses()
         m_oViewer.OnUi(Sub() m_oForm.BeginInvoke(New Action(AddressOf m_oForm.AboutToolStripMenuItem.PerformClick)))
         Viewer.WaitFor(Function() m_oViewer.Shown(Of SplashScreen)() IsNot Nothing)
         Dim oAbout As SplashScreen = m_oViewer.Shown(Of SplashScreen)()
         Assert.Equal({"ws23xxViewer", "Version 1.00.0.0"}, m_oViewer.OnUi(Function() {oAbout.ApplicationTitle.Text, oAbout.Version.Text}))
-        m_oViewer.OnUi(Sub() oAbout.Hide())
-        Viewer.WaitFor(Function() m_oViewer.Shown(Of SplashScreen)() Is Nothing)
+        ' A click on the title dismisses it, as a user would; the menu's handler then disposes it.
+        m_oViewer.OnUi(Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oAbout.ApplicationTitle, {EventArgs.Empty}))
+        Viewer.WaitFor(Function() m_oViewer.OnUi(Function() oAbout.IsDisposed))
+        Assert.True(m_oViewer.OnUi(Function() m_oForm.Enabled))
     End Sub
 
     ''' <summary>
