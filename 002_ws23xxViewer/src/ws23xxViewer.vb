@@ -575,8 +575,10 @@ Friend Class ws23xxViewer
                 Throw New Exception(result)
             End If
         Catch ex As Exception
-            ' ex.ToString includes the exception type and stack trace, not only the message.
-            MsgBox("Weather Underground Update failed." & vbCrLf & vbCrLf & "Exception: " & ex.ToString, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "ws23xx Viewer")
+            ' ex.ToString includes the exception type and stack trace, not only the message. The box
+            ' is shown on the form's thread: under Mono, one shown from this thread disables the form
+            ' from here, which throws and ends the program.
+            Me.Invoke(New MethodInvoker(Sub() MsgBox("Weather Underground Update failed." & vbCrLf & vbCrLf & "Exception: " & ex.ToString, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "ws23xx Viewer")))
         Finally
             wClient.Dispose()
         End Try
