@@ -145,7 +145,7 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
-    Public Sub PollUploadsReadingsToWeatherUnderground()
+    Public Sub PollUploadsReadingsOrShowsTheRefusal()
         Dim oFree As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         oFree.Start()
         Dim iPort As Integer = CType(oFree.LocalEndpoint, Net.IPEndPoint).Port
@@ -167,6 +167,21 @@ Public Class ViewerTests
             For Each strReading As String In {"tempf=42.08", "humidity=78", "baromin=29.15"}
                 Assert.Contains(" " & strReading & " ", oUpload.Result & " ")
             Next
+
+            ' A refused upload shows the service's answer in a message box on the form's thread.
+            oSettings("Password") = "wrong"
+            m_oViewer.OnUi(Sub() m_oForm.Button3.PerformClick())
+            Dim oBox As Form = Nothing
+            Viewer.WaitFor(Function()
+                               oBox = m_oViewer.OnUi(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm"))
+                               Return oBox IsNot Nothing
+                           End Function)
+            ' Mono's message box keeps its text in this field.
+            Dim strText As String = m_oViewer.OnUi(Function() oBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(oBox))
+            Assert.StartsWith("Weather Underground Update failed.", strText)
+            Assert.Contains("wrong station id or password", strText)
+            m_oViewer.OnUi(Sub() oBox.Close())
+            Viewer.WaitFor(Function() m_oViewer.OnUi(Function() m_oForm.Enabled AndAlso m_oForm.Button3.Enabled))
         Finally
             oSettings("UploadInterval") = "0"
             oService.Kill()
