@@ -35,7 +35,7 @@ Module Station
             Return 2
         End If
         LoadMemory(args(0))
-        Dim strLink As String = IIf(args.Length > 1, args(1), "COM1")
+        Dim strLink As String = If(args.Length > 1, args(1), "COM1")
 
         Dim iMaster As Integer = posix_openpt(O_RDWR Or O_NOCTTY)
         If iMaster < 0 OrElse grantpt(iMaster) <> 0 OrElse unlockpt(iMaster) <> 0 Then
