@@ -44,6 +44,16 @@ Public Class Viewer
         Return OnUi(Function() Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible))
     End Function
 
+    ''' <summary>
+    ''' Clicks what shows a dialog, without waiting for the click's handler, and returns the dialog
+    ''' once it shows.
+    ''' </summary>
+    Public Function OpenDialog(Of T As Form)(ByVal click As Action) As T
+        OnUi(Sub() Form.BeginInvoke(click))
+        WaitFor(Function() Shown(Of T)() IsNot Nothing)
+        Return Shown(Of T)()
+    End Function
+
     Public Shared Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal iSeconds As Integer = 60)
         Dim dtmEnd As Date = Now.AddSeconds(iSeconds)
         Do Until condition()

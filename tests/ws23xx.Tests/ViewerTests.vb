@@ -14,9 +14,7 @@ Public Class ViewerTests
 
     <Fact>
     Public Sub OptionsSetPortAndSaveSettings()
-        m_oViewer.OnUi(Sub() m_oForm.BeginInvoke(New Action(AddressOf m_oForm.OptionsToolStripMenuItem.PerformClick)))
-        Viewer.WaitFor(Function() m_oViewer.Shown(Of Options)() IsNot Nothing)
-        Dim oOptions As Options = m_oViewer.Shown(Of Options)()
+        Dim oOptions As Options = m_oViewer.OpenDialog(Of Options)(AddressOf m_oForm.OptionsToolStripMenuItem.PerformClick)
         m_oViewer.OnUi(Sub()
                            oOptions.COM3.Checked = True
                            oOptions.tbStationId.Text = "KXX123"
@@ -31,9 +29,7 @@ Public Class ViewerTests
         ws23xxViewer.My.MySettings.Default.Reload()
         Assert.Equal({"3", "KXX123", "secret", "10"}, From n In {"COMPort", "StationId", "Password", "UploadInterval"} Select CStr(ws23xxViewer.My.MySettings.Default(n)))
 
-        m_oViewer.OnUi(Sub() m_oForm.BeginInvoke(New Action(AddressOf m_oForm.OptionsToolStripMenuItem.PerformClick)))
-        Viewer.WaitFor(Function() m_oViewer.Shown(Of Options)() IsNot Nothing)
-        oOptions = m_oViewer.Shown(Of Options)()
+        oOptions = m_oViewer.OpenDialog(Of Options)(AddressOf m_oForm.OptionsToolStripMenuItem.PerformClick)
         Assert.Equal({"True", "KXX123", "10"}, m_oViewer.OnUi(Function() {oOptions.COM3.Checked.ToString, oOptions.tbStationId.Text, oOptions.udInterval.Text}))
         m_oViewer.OnUi(Sub()
                            oOptions.COM1.Checked = True
@@ -46,9 +42,7 @@ Public Class ViewerTests
 
     <Fact>
     Public Sub AboutShowsTitleAndVersionAndCloses()
-        m_oViewer.OnUi(Sub() m_oForm.BeginInvoke(New Action(AddressOf m_oForm.AboutToolStripMenuItem.PerformClick)))
-        Viewer.WaitFor(Function() m_oViewer.Shown(Of SplashScreen)() IsNot Nothing)
-        Dim oAbout As SplashScreen = m_oViewer.Shown(Of SplashScreen)()
+        Dim oAbout As SplashScreen = m_oViewer.OpenDialog(Of SplashScreen)(AddressOf m_oForm.AboutToolStripMenuItem.PerformClick)
         Assert.Equal({"ws23xxViewer", "Version 1.00.0.0"}, m_oViewer.OnUi(Function() {oAbout.ApplicationTitle.Text, oAbout.Version.Text}))
         ' A click on the title dismisses it, as a user would; the menu's handler then disposes it.
         m_oViewer.OnUi(Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oAbout.ApplicationTitle, {EventArgs.Empty}))
@@ -126,9 +120,7 @@ Public Class ViewerTests
     Public Sub CommandExplorerListsRawFields()
         ManualPoll()
         For Each bOpenAgain As Boolean In {False, True}
-            m_oViewer.OnUi(Sub() m_oForm.BeginInvoke(New Action(AddressOf m_oForm.Button1.PerformClick)))
-            Viewer.WaitFor(Function() m_oViewer.Shown(Of CommandExplorer)() IsNot Nothing)
-            Dim oExplorer As CommandExplorer = m_oViewer.Shown(Of CommandExplorer)()
+            Dim oExplorer As CommandExplorer = m_oViewer.OpenDialog(Of CommandExplorer)(AddressOf m_oForm.Button1.PerformClick)
             If Not bOpenAgain Then
                 For Each oCase In {Tuple.Create(WEATHER_COMMAND.COMMAND_TEMP_INSIDE, {"22.3", "18.7", "25.1"}),
                                    Tuple.Create(WEATHER_COMMAND.COMMAND_HUMIDITY_OUTSIDE, {"78", "65", "91"})}
