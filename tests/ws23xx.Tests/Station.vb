@@ -10,13 +10,21 @@ Public Class Station
     Public Sub New(ByVal strPort As String, ByVal ParamArray strLines() As String)
         Dim strMemory As String = IO.Path.GetFullPath(strPort & "-memory.txt")
         IO.File.WriteAllLines(strMemory, IO.File.ReadAllLines("sample-memory.txt").Concat(strLines))
-        Dim oStart As New ProcessStartInfo("mono", "ws2300station.exe """ & strMemory & """ " & strPort)
+        m_oProcess = Start("ws2300station.exe """ & strMemory & """ " & strPort)
+    End Sub
+
+    ''' <summary>
+    ''' Starts a stand-in under mono and returns once it has printed its first line, which each
+    ''' prints when it is ready (the station once its link stands).
+    ''' </summary>
+    Public Shared Function Start(ByVal strArguments As String) As Process
+        Dim oStart As New ProcessStartInfo("mono", strArguments)
         oStart.UseShellExecute = False
         oStart.RedirectStandardOutput = True
-        m_oProcess = Process.Start(oStart)
-        ' The stand-in prints its first line once the link stands.
-        m_oProcess.StandardOutput.ReadLine()
-    End Sub
+        Dim oProcess As Process = Process.Start(oStart)
+        oProcess.StandardOutput.ReadLine()
+        Return oProcess
+    End Function
 
     ''' <summary>
     ''' Stops the stand-in without ending it: the link stays, and nothing answers.

@@ -142,13 +142,9 @@ Public Class ViewerTests
         oFree.Start()
         Dim iPort As Integer = CType(oFree.LocalEndpoint, Net.IPEndPoint).Port
         oFree.Stop()
-        Dim oStart As New ProcessStartInfo("mono", "wuupload.exe " & iPort & " KXX123 secret")
-        oStart.UseShellExecute = False
-        oStart.RedirectStandardOutput = True
-        Dim oService As Process = Process.Start(oStart)
+        Dim oService As Process = Station.Start("wuupload.exe " & iPort & " KXX123 secret")
         Dim oSettings = ws23xxViewer.My.MySettings.Default
         Try
-            oService.StandardOutput.ReadLine()
             oSettings("UploadUrl") = "http://127.0.0.1:" & iPort & "/weatherstation/updateweatherstation.php"
             oSettings("StationId") = "KXX123"
             oSettings("Password") = "secret"
