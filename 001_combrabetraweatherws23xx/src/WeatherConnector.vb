@@ -201,12 +201,12 @@ Public Class WeatherConnector
 
             Case WEATHER_COMMAND.COMMAND_CLEAR_WIND_CHILL_MIN
                 Dim strData() As String = WeatherCommand(WEATHER_COMMAND.COMMAND_WIND_CHILL)
-                Dim strDataCoded As String = BinaryDataCoding(CSng(CShort(strData(0)) + 0.1))
+                Dim strDataCoded As String = BinaryDataCoding(CSng(CDbl(strData(0)) + 0.1))
                 Return SendCommand(iCommand, , strDataCoded)
 
             Case WEATHER_COMMAND.COMMAND_CLEAR_WIND_CHILL_MAX
                 Dim strData() As String = WeatherCommand(WEATHER_COMMAND.COMMAND_WIND_CHILL)
-                Dim strDataCoded As String = BinaryDataCoding(CSng(CShort(strData(0)) - 0.1))
+                Dim strDataCoded As String = BinaryDataCoding(CSng(CDbl(strData(0)) - 0.1))
                 Return SendCommand(iCommand, , strDataCoded)
             Case WEATHER_COMMAND.COMMAND_DEW_POINT
                 Dim strData() As String = SendCommand(iCommand, 7)
@@ -233,14 +233,13 @@ Public Class WeatherConnector
                 Return Split(strTemp, ",")
             Case WEATHER_COMMAND.COMMAND_CLEAR_DEW_POINT_MIN
                 Dim strData() As String = WeatherCommand(WEATHER_COMMAND.COMMAND_DEW_POINT)
-                ' CShort rounds the reading to a whole degree before 0.1 is added, so 22.34 is
-                ' written as 22.1 ("5210").
-                Dim strDataCoded As String = BinaryDataCoding(CSng(CShort(strData(0)) + 0.1))
+                ' The reading keeps its hundredths, so 22.34 is written as 22.44 ("5244").
+                Dim strDataCoded As String = BinaryDataCoding(CSng(CDbl(strData(0)) + 0.1))
                 Return SendCommand(iCommand, , strDataCoded)
 
             Case WEATHER_COMMAND.COMMAND_CLEAR_DEW_POINT_MAX
                 Dim strData() As String = WeatherCommand(WEATHER_COMMAND.COMMAND_DEW_POINT)
-                Dim strDataCoded As String = BinaryDataCoding(CSng(CShort(strData(0)) - 0.1))
+                Dim strDataCoded As String = BinaryDataCoding(CSng(CDbl(strData(0)) - 0.1))
                 Return SendCommand(iCommand, , strDataCoded)
                 
             Case WEATHER_COMMAND.COMMAND_HUMIDITY_INSIDE
@@ -297,12 +296,11 @@ Public Class WeatherConnector
                 ' The reading is byte 6 and the high digit of byte 5 as whole units, with the
                 ' low digit of byte 5 as tenths. A leading digit above 4 means below 1000,
                 ' e.g. "98" and "72" give 987.2 and then 29.15. Otherwise "1" is prefixed,
-                ' e.g. "01" and "32" give 1013.2, which CShort rounds to 1013 before dividing,
-                ' for 29.91.
+                ' e.g. "01" and "32" give 1013.2 and then 29.92.
                 If CShort(Left(strData(6), 1)) > 4 Then
                     strReturn(0) = FormatNumber(CSng(strData(6) & Left(strData(5), 1) & "." & Right(strData(5), 1)) / 33.865307486631, 2)
                 Else 'german 1000hp barometer
-                    strReturn(0) = FormatNumber(CShort("1" & strData(6) & Left(strData(5), 1) & "." & Right(strData(5), 1)) / 33.865307486631, 2)
+                    strReturn(0) = FormatNumber(CSng("1" & strData(6) & Left(strData(5), 1) & "." & Right(strData(5), 1)) / 33.865307486631, 2)
                 End If
                 Return strReturn
 

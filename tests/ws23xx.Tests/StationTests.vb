@@ -29,7 +29,7 @@ Public Class StationTests
             Dim oWeather As New WeatherConnector(COMM_PORT.COM4)
             Assert.Equal("Overcast", oWeather.WeatherForecast)
             Dim wb As WEATHER_BAROMETER = oWeather.WeatherBarometer
-            Assert.Equal(29.91F, wb.CurrentBarometricPressure)
+            Assert.Equal(29.92F, wb.CurrentBarometricPressure)
             Assert.Equal("Falling", wb.CurrentBarometricTendency)
         End Using
     End Sub
@@ -136,22 +136,23 @@ Public Class StationTests
 End Class
 
 ''' <summary>
-''' Each clear writes a new minimum and maximum from the current reading, on a stand-in of its
-''' own so the readings above keep the sample's values.
+''' Each clear writes a new minimum and maximum from the current reading, its decimals kept, on a
+''' stand-in of its own so the readings above keep the sample's values.
 ''' </summary>
 Public Class ClearTests
 
     <Theory>
     <InlineData("ClearInsideTempMinMax", WEATHER_COMMAND.COMMAND_TEMP_INSIDE, "22.4", "22.2")>
     <InlineData("ClearOutsideTempMinMax", WEATHER_COMMAND.COMMAND_TEMP_OUTSIDE, "5.7", "5.5")>
-    <InlineData("ClearWindChillMinMax", WEATHER_COMMAND.COMMAND_WIND_CHILL, "3.1", "2.9")>
-    <InlineData("ClearDewPointMinMax", WEATHER_COMMAND.COMMAND_DEW_POINT, "8.1", "7.9")>
+    <InlineData("ClearWindChillMinMax", WEATHER_COMMAND.COMMAND_WIND_CHILL, "3.2", "3")>
+    <InlineData("ClearDewPointMinMax", WEATHER_COMMAND.COMMAND_DEW_POINT, "8.55", "8.35")>
     Public Sub ClearWritesMinimumAndMaximum(ByVal strClear As String, ByVal iRead As WEATHER_COMMAND, ByVal strMinimum As String, ByVal strMaximum As String)
         Using New Station("COM3")
             Dim oWeather As New WeatherConnector(COMM_PORT.COM3)
             Assert.True(CallByName(oWeather, strClear, CallType.Method))
             Dim strData() As String = oWeather.WeatherCommand(iRead)
-            Assert.Equal({strMinimum, strMaximum}, {strData(1), strData(2)})
+            ' The read sums its digits as Double, so 8.35 comes back as 8.34999999999999.
+            Assert.Equal({strMinimum, strMaximum}, {CStr(Math.Round(CDbl(strData(1)), 2)), CStr(Math.Round(CDbl(strData(2)), 2))})
         End Using
     End Sub
 End Class

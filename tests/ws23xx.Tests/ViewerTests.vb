@@ -96,15 +96,15 @@ Public Class ViewerTests
             Try
                 For Each oCase In {Tuple.Create(m_oForm.Command1, WEATHER_COMMAND.COMMAND_TEMP_INSIDE, "22.4", "22.2"),
                                    Tuple.Create(m_oForm.Command2, WEATHER_COMMAND.COMMAND_TEMP_OUTSIDE, "5.7", "5.5"),
-                                   Tuple.Create(m_oForm.Command3, WEATHER_COMMAND.COMMAND_WIND_CHILL, "3.1", "2.9"),
-                                   Tuple.Create(m_oForm.Command4, WEATHER_COMMAND.COMMAND_DEW_POINT, "8.1", "7.9")}
+                                   Tuple.Create(m_oForm.Command3, WEATHER_COMMAND.COMMAND_WIND_CHILL, "3.2", "3"),
+                                   Tuple.Create(m_oForm.Command4, WEATHER_COMMAND.COMMAND_DEW_POINT, "8.55", "8.35")}
                     ' A Reset leaves Timer1 running; it is stopped here so no poll runs beside the test.
                     Dim strData() As String = m_oViewer.OnUi(Function()
                                                                  oCase.Item1.PerformClick()
                                                                  m_oForm.Timer1.Enabled = False
                                                                  Return m_oForm.m_oWeather.WeatherCommand(oCase.Item2)
                                                              End Function)
-                    Assert.Equal({oCase.Item3, oCase.Item4}, {strData(1), strData(2)})
+                    Assert.Equal({oCase.Item3, oCase.Item4}, {CStr(Math.Round(CDbl(strData(1)), 2)), CStr(Math.Round(CDbl(strData(2)), 2))})
                 Next
             Finally
                 m_oViewer.OnUi(Sub() m_oForm.m_oWeather.CommPort = COMM_PORT.COM1)
