@@ -463,10 +463,10 @@ Friend Class ws23xxViewer
         Command4.Enabled = False
 
         ' Disabling and re-enabling Timer1 around the clear restarts its countdown from the
-        ' current Interval.
+        ' current Interval while adaptive polling is on; otherwise it stays off.
         Timer1.Enabled = False
         m_oWeather.ClearInsideTempMinMax(WEATHER_VALUES_TO_CLEAR.WEATHER_TYPE_MIN_AND_MAX)
-        Timer1.Enabled = True
+        Timer1.Enabled = (Button2.Text = "Stop Polling")
 
         Command1.Enabled = True
         Command2.Enabled = True
@@ -483,7 +483,7 @@ Friend Class ws23xxViewer
 
         Timer1.Enabled = False
         m_oWeather.ClearOutsideTempMinMax(WEATHER_VALUES_TO_CLEAR.WEATHER_TYPE_MIN_AND_MAX)
-        Timer1.Enabled = True
+        Timer1.Enabled = (Button2.Text = "Stop Polling")
 
         Command1.Enabled = True
         Command2.Enabled = True
@@ -499,7 +499,7 @@ Friend Class ws23xxViewer
 
         Timer1.Enabled = False
         m_oWeather.ClearWindChillMinMax(WEATHER_VALUES_TO_CLEAR.WEATHER_TYPE_MIN_AND_MAX)
-        Timer1.Enabled = True
+        Timer1.Enabled = (Button2.Text = "Stop Polling")
 
         Command1.Enabled = True
         Command2.Enabled = True
@@ -515,7 +515,7 @@ Friend Class ws23xxViewer
 
         Timer1.Enabled = False
         m_oWeather.ClearDewPointMinMax(WEATHER_VALUES_TO_CLEAR.WEATHER_TYPE_MIN_AND_MAX)
-        Timer1.Enabled = True
+        Timer1.Enabled = (Button2.Text = "Stop Polling")
 
         Command1.Enabled = True
         Command2.Enabled = True

@@ -98,12 +98,14 @@ Public Class ViewerTests
                                    Tuple.Create(m_oForm.Command2, WEATHER_COMMAND.COMMAND_TEMP_OUTSIDE, "5.7", "5.5"),
                                    Tuple.Create(m_oForm.Command3, WEATHER_COMMAND.COMMAND_WIND_CHILL, "3.2", "3"),
                                    Tuple.Create(m_oForm.Command4, WEATHER_COMMAND.COMMAND_DEW_POINT, "8.55", "8.35")}
-                    ' A Reset leaves Timer1 running; it is stopped here so no poll runs beside the test.
+                    ' Polling is stopped, so a Reset leaves Timer1 off.
+                    Dim bTimer As Boolean = True
                     Dim strData() As String = m_oViewer.OnUi(Function()
                                                                  oCase.Item1.PerformClick()
-                                                                 m_oForm.Timer1.Enabled = False
+                                                                 bTimer = m_oForm.Timer1.Enabled
                                                                  Return m_oForm.m_oWeather.WeatherCommand(oCase.Item2)
                                                              End Function)
+                    Assert.False(bTimer)
                     Assert.Equal({oCase.Item3, oCase.Item4}, {CStr(Math.Round(CDbl(strData(1)), 2)), CStr(Math.Round(CDbl(strData(2)), 2))})
                 Next
             Finally
