@@ -212,14 +212,15 @@ Friend Class ws23xxViewer
             End If
 
         Catch ex As Exception
-            ' Matches on the exact message text. Any other exception leaves Button1, Button2 and
-            ' Button3 in their current state.
-            If ex.Message = "Unable to communicate with the weather station" Then
-                Button1Enabled(True)
-                Button2Enabled(True)
-                If Button3.Tag.ToString = "button3" Then
-                    Button3Enabled(True)
-                End If
+            ' Any failure gives the buttons back. One other than the exact communication message
+            ' is also shown, on the form's thread as in SendWeatherUndergroundData.
+            Button1Enabled(True)
+            Button2Enabled(True)
+            If Button3.Tag.ToString = "button3" Then
+                Button3Enabled(True)
+            End If
+            If ex.Message <> "Unable to communicate with the weather station" Then
+                Me.Invoke(New MethodInvoker(Sub() MsgBox("There was a problem reading the Weather Station" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "ws23xx Viewer")))
             End If
         End Try
 

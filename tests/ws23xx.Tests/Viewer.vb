@@ -54,6 +54,21 @@ Public Class Viewer
         Return Shown(Of T)()
     End Function
 
+    ''' <summary>
+    ''' Waits until a message box shows, closes it and returns its text, which Mono's box keeps in
+    ''' the field msgbox_text.
+    ''' </summary>
+    Public Function CloseMessageBox() As String
+        Dim oBox As Form = Nothing
+        WaitFor(Function()
+                    oBox = OnUi(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm"))
+                    Return oBox IsNot Nothing
+                End Function)
+        Dim strText As String = OnUi(Function() oBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(oBox))
+        OnUi(Sub() oBox.Close())
+        Return strText
+    End Function
+
     Public Shared Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal iSeconds As Integer = 60)
         Dim dtmEnd As Date = Now.AddSeconds(iSeconds)
         Do Until condition()

@@ -72,6 +72,18 @@ Public Class ViewerTests
         Assert.Equal({Color.Red, Color.Red, Color.Green, Color.Green, Color.Green},
                      m_oViewer.OnUi(Function() {m_oForm.pbGeneralAlarm.BackColor, m_oForm.pbOutsideTempAlarm.BackColor, m_oForm.pbInsideTempAlarm.BackColor, m_oForm.pbRainAlarm.BackColor, m_oForm.pbWindAlarm.BackColor}))
         Assert.True(m_oViewer.OnUi(Function() m_oForm.lblAlarm.Visible))
+
+        ' A read that fails on the station's data is shown, and the buttons come back.
+        Using New Station("COM3", "200 0A 14 14")
+            m_oViewer.OnUi(Sub() m_oForm.m_oWeather.CommPort = COMM_PORT.COM3)
+            Try
+                m_oViewer.OnUi(Sub() m_oForm.Button3.PerformClick())
+                Assert.StartsWith("There was a problem reading the Weather Station", m_oViewer.CloseMessageBox())
+                Viewer.WaitFor(Function() m_oViewer.OnUi(Function() m_oForm.Button2.Enabled AndAlso m_oForm.Button3.Enabled))
+            Finally
+                m_oViewer.OnUi(Sub() m_oForm.m_oWeather.CommPort = COMM_PORT.COM1)
+            End Try
+        End Using
     End Sub
 
     <Fact>
@@ -161,16 +173,9 @@ Public Class ViewerTests
             ' A refused upload shows the service's answer in a message box on the form's thread.
             oSettings("Password") = "wrong"
             m_oViewer.OnUi(Sub() m_oForm.Button3.PerformClick())
-            Dim oBox As Form = Nothing
-            Viewer.WaitFor(Function()
-                               oBox = m_oViewer.OnUi(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm"))
-                               Return oBox IsNot Nothing
-                           End Function)
-            ' Mono's message box keeps its text in this field.
-            Dim strText As String = m_oViewer.OnUi(Function() oBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(oBox))
+            Dim strText As String = m_oViewer.CloseMessageBox()
             Assert.StartsWith("Weather Underground Update failed.", strText)
             Assert.Contains("wrong station id or password", strText)
-            m_oViewer.OnUi(Sub() oBox.Close())
             Viewer.WaitFor(Function() m_oViewer.OnUi(Function() m_oForm.Enabled AndAlso m_oForm.Button3.Enabled))
         Finally
             oSettings("UploadInterval") = "0"
