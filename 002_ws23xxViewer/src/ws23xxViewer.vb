@@ -552,19 +552,19 @@ Friend Class ws23xxViewer
 
         ' Reads wind, ot, wb and dp as the last UpdateForecast left them. The dateutc parts are
         ' not zero-padded, so 9:05:03 UTC is sent as 9:5:3. Clouds is empty when the forecast is
-        ' exactly "Clear" and OVC otherwise.
+        ' exactly "Clear" and OVC otherwise. Readings are written with a "." whatever the culture.
         url = My.Settings.Item("UploadUrl").ToString & _
             "?action=updateraw&ID=" & Uri.EscapeDataString(My.Settings.Item("StationId").ToString) & _
             "&PASSWORD=" & Uri.EscapeDataString(My.Settings.Item("Password").ToString) & _
             "&softwaretype=ws23xxviewer&dateutc=" & dtime.ToUniversalTime.Year & "-" & dtime.ToUniversalTime.Month & "-" & dtime.ToUniversalTime.Day & " " & dtime.ToUniversalTime.Hour & ":" & dtime.ToUniversalTime.Minute & ":" & dtime.ToUniversalTime.Second & _
-            "&winddir=" & wind.CurrentWindDirection.ToString & _
-            "&windspeedmph=" & wind.CurrentWindspeed.ToString & _
-            "&windgustmph=" & windgust.ToString & _
+            "&winddir=" & wind.CurrentWindDirection.ToString(Globalization.CultureInfo.InvariantCulture) & _
+            "&windspeedmph=" & wind.CurrentWindspeed.ToString(Globalization.CultureInfo.InvariantCulture) & _
+            "&windgustmph=" & windgust.ToString(Globalization.CultureInfo.InvariantCulture) & _
             "&humidity=" & m_oWeather.WeatherOutsideHumidity.CurrentHumidity.ToString & _
-            "&tempf=" & ot.CurrentTemperature.ToString & _
-            "&rainin=" & m_oWeather.WeatherRainfall.RainfallLastHour.ToString & _
-            "&baromin=" & wb.CurrentBarometricPressure.ToString & _
-            "&dewptf=" & dp.CurrentTemperature.ToString & _
+            "&tempf=" & ot.CurrentTemperature.ToString(Globalization.CultureInfo.InvariantCulture) & _
+            "&rainin=" & m_oWeather.WeatherRainfall.RainfallLastHour.ToString(Globalization.CultureInfo.InvariantCulture) & _
+            "&baromin=" & wb.CurrentBarometricPressure.ToString(Globalization.CultureInfo.InvariantCulture) & _
+            "&dewptf=" & dp.CurrentTemperature.ToString(Globalization.CultureInfo.InvariantCulture) & _
             "&weather=" & _
             "&clouds=" & IIf(m_oWeather.WeatherForecast = "Clear", "", "OVC").ToString
 
