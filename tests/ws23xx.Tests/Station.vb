@@ -33,6 +33,14 @@ Public Class Station
         Process.Start("kill", "-STOP " & m_oProcess.Id).WaitForExit()
     End Sub
 
+    ''' <summary>
+    ''' The minimum and maximum of a temperature read, to hundredths: the read sums its digits as
+    ''' Double, so 8.35 comes back as 8.34999999999999.
+    ''' </summary>
+    Public Shared Function MinimumAndMaximum(ByVal strData() As String) As String()
+        Return {CStr(Math.Round(CDbl(strData(1)), 2)), CStr(Math.Round(CDbl(strData(2)), 2))}
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         m_oProcess.Kill()
         m_oProcess.WaitForExit()

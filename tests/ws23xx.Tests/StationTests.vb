@@ -151,8 +151,7 @@ Public Class ClearTests
             Dim oWeather As New WeatherConnector(COMM_PORT.COM3)
             Assert.True(CallByName(oWeather, strClear, CallType.Method))
             Dim strData() As String = oWeather.WeatherCommand(iRead)
-            ' The read sums its digits as Double, so 8.35 comes back as 8.34999999999999.
-            Assert.Equal({strMinimum, strMaximum}, {CStr(Math.Round(CDbl(strData(1)), 2)), CStr(Math.Round(CDbl(strData(2)), 2))})
+            Assert.Equal({strMinimum, strMaximum}, Station.MinimumAndMaximum(strData))
         End Using
     End Sub
 End Class

@@ -55,6 +55,21 @@ Public Class Viewer
     End Function
 
     ''' <summary>
+    ''' Runs a test against a stand-in of its own on COM3, with lines that change the sample, and
+    ''' points the viewer back at COM1 afterwards.
+    ''' </summary>
+    Public Sub OnStation(ByVal oTest As Action, ByVal ParamArray strLines() As String)
+        Using New Station("COM3", strLines)
+            OnUi(Sub() Form.m_oWeather.CommPort = COMM_PORT.COM3)
+            Try
+                oTest()
+            Finally
+                OnUi(Sub() Form.m_oWeather.CommPort = COMM_PORT.COM1)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Waits until a message box shows, closes it and returns its text, which Mono's box keeps in
     ''' the field msgbox_text.
     ''' </summary>

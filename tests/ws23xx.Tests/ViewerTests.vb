@@ -74,16 +74,11 @@ Public Class ViewerTests
         Assert.True(m_oViewer.OnUi(Function() m_oForm.lblAlarm.Visible))
 
         ' A read that fails on the station's data is shown, and the buttons come back.
-        Using New Station("COM3", "200 0A 14 14")
-            m_oViewer.OnUi(Sub() m_oForm.m_oWeather.CommPort = COMM_PORT.COM3)
-            Try
-                m_oViewer.OnUi(Sub() m_oForm.Button3.PerformClick())
-                Assert.StartsWith("There was a problem reading the Weather Station", m_oViewer.CloseMessageBox())
-                Viewer.WaitFor(Function() m_oViewer.OnUi(Function() m_oForm.Button2.Enabled AndAlso m_oForm.Button3.Enabled))
-            Finally
-                m_oViewer.OnUi(Sub() m_oForm.m_oWeather.CommPort = COMM_PORT.COM1)
-            End Try
-        End Using
+        m_oViewer.OnStation(Sub()
+                                m_oViewer.OnUi(Sub() m_oForm.Button3.PerformClick())
+                                Assert.StartsWith("There was a problem reading the Weather Station", m_oViewer.CloseMessageBox())
+                                Viewer.WaitFor(Function() m_oViewer.OnUi(Function() m_oForm.Button2.Enabled AndAlso m_oForm.Button3.Enabled))
+                            End Sub, "200 0A 14 14")
     End Sub
 
     <Fact>
@@ -103,27 +98,22 @@ Public Class ViewerTests
 
     <Fact>
     Public Sub ResetButtonsClearMinimumAndMaximum()
-        Using New Station("COM3")
-            m_oViewer.OnUi(Sub() m_oForm.m_oWeather.CommPort = COMM_PORT.COM3)
-            Try
-                For Each oCase In {Tuple.Create(m_oForm.Command1, WEATHER_COMMAND.COMMAND_TEMP_INSIDE, "22.4", "22.2"),
-                                   Tuple.Create(m_oForm.Command2, WEATHER_COMMAND.COMMAND_TEMP_OUTSIDE, "5.7", "5.5"),
-                                   Tuple.Create(m_oForm.Command3, WEATHER_COMMAND.COMMAND_WIND_CHILL, "3.2", "3"),
-                                   Tuple.Create(m_oForm.Command4, WEATHER_COMMAND.COMMAND_DEW_POINT, "8.55", "8.35")}
-                    ' Polling is stopped, so a Reset leaves Timer1 off.
-                    Dim bTimer As Boolean = True
-                    Dim strData() As String = m_oViewer.OnUi(Function()
-                                                                 oCase.Item1.PerformClick()
-                                                                 bTimer = m_oForm.Timer1.Enabled
-                                                                 Return m_oForm.m_oWeather.WeatherCommand(oCase.Item2)
-                                                             End Function)
-                    Assert.False(bTimer)
-                    Assert.Equal({oCase.Item3, oCase.Item4}, {CStr(Math.Round(CDbl(strData(1)), 2)), CStr(Math.Round(CDbl(strData(2)), 2))})
-                Next
-            Finally
-                m_oViewer.OnUi(Sub() m_oForm.m_oWeather.CommPort = COMM_PORT.COM1)
-            End Try
-        End Using
+        m_oViewer.OnStation(Sub()
+                                For Each oCase In {Tuple.Create(m_oForm.Command1, WEATHER_COMMAND.COMMAND_TEMP_INSIDE, "22.4", "22.2"),
+                                                   Tuple.Create(m_oForm.Command2, WEATHER_COMMAND.COMMAND_TEMP_OUTSIDE, "5.7", "5.5"),
+                                                   Tuple.Create(m_oForm.Command3, WEATHER_COMMAND.COMMAND_WIND_CHILL, "3.2", "3"),
+                                                   Tuple.Create(m_oForm.Command4, WEATHER_COMMAND.COMMAND_DEW_POINT, "8.55", "8.35")}
+                                    ' Polling is stopped, so a Reset leaves Timer1 off.
+                                    Dim bTimer As Boolean = True
+                                    Dim strData() As String = m_oViewer.OnUi(Function()
+                                                                                 oCase.Item1.PerformClick()
+                                                                                 bTimer = m_oForm.Timer1.Enabled
+                                                                                 Return m_oForm.m_oWeather.WeatherCommand(oCase.Item2)
+                                                                             End Function)
+                                    Assert.False(bTimer)
+                                    Assert.Equal({oCase.Item3, oCase.Item4}, Station.MinimumAndMaximum(strData))
+                                Next
+                            End Sub)
     End Sub
 
     ''' <summary>
