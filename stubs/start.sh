@@ -10,7 +10,7 @@ cd "$(dirname "$0")/.."
 export LC_ALL=C
 dotnet build ws23xx.sln -nologo -v q
 gcc -shared -fPIC -o stubs/modemlines.so stubs/modemlines.c -ldl
-mkdir -p run && find run -mindepth 1 -maxdepth 1 ! -name data -exec rm -rf {} + && cp 002_ws23xxViewer/src/bin/Debug/net48/* run/ && cd run
+mkdir -p run && find run -mindepth 1 -maxdepth 1 ! -name data -exec rm -rf {} + && cp src/ws23xxViewer/bin/Debug/net48/* run/ && cd run
 port=${UPLOAD_PORT:-8023}
 sed -i "s|<value>https://[^<]*</value>|<value>http://127.0.0.1:$port/weatherstation/updateweatherstation.php</value>|" ws23xxViewer.exe.config
 
