@@ -738,7 +738,7 @@ Public Class WeatherConnector
             ' This is the same digit used as the advisory alarm state. When bit &H4 is clear,
             ' the Get ends without Return and yields False.
             iMask = CInt("&H" & strReturn(3).Substring(0, 1))
-            If (iMask And &H4) > 0 Then 'a4 
+            If (iMask And WEATHER_ALARMS_STATE.ALARM_AUDIBLE_ALARM) > 0 Then 'a4 
                 Return True
             End If
         End Get

@@ -128,31 +128,31 @@ Friend Class ws23xxViewer
 
             alarms = m_oWeather.WeatherAlarmsStatusAndState
 
-            If (alarms.WeatherAdvisoryAlarmStatus And 2) > 0 Then
+            If (alarms.WeatherAdvisoryAlarmStatus And WEATHER_ALARMS_STATUS.ALARM_WEATHER_ADVISORY) > 0 Then
                 UpdateAdvisoryAlarm(Color.Green)
             Else
                 UpdateAdvisoryAlarm(Color.Gray)
             End If
 
-            If (alarms.OutsideTempAlarmStatus And 12) > 0 Then
+            If (alarms.OutsideTempAlarmStatus And WEATHER_ALARMS_STATUS.ALARM_OUTSIDE_TEMP) > 0 Then
                 UpdateOutsideTempAlarm(Color.Green)
             Else
                 UpdateOutsideTempAlarm(Color.Gray)
             End If
 
-            If (alarms.InsideTempAlarmStatus And 3) > 0 Then
+            If (alarms.InsideTempAlarmStatus And WEATHER_ALARMS_STATUS.ALARM_INSIDE_TEMP) > 0 Then
                 UpdateInsideTempAlarm(Color.Green)
             Else
                 UpdateInsideTempAlarm(Color.Gray)
             End If
 
-            If (alarms.RainAlarmStatus And 3) > 0 Then
+            If (alarms.RainAlarmStatus And WEATHER_ALARMS_STATUS.ALARM_RAIN) > 0 Then
                 UpdateRainAlarm(Color.Green)
             Else
                 UpdateRainAlarm(Color.Gray)
             End If
 
-            If (alarms.WindAlarmStatus And 3) > 0 Or (alarms.WindAlarmStatus And 4) > 0 Then
+            If (alarms.WindAlarmStatus And WEATHER_ALARMS_STATUS.ALARM_WINDSPEED) > 0 Or (alarms.WindAlarmStatus And WEATHER_ALARMS_STATUS.ALARM_WIND_DIRECTION) > 0 Then
                 UpdateWindAlarm(Color.Green)
             Else
                 UpdateWindAlarm(Color.Gray)
@@ -160,23 +160,23 @@ Friend Class ws23xxViewer
 
             '----------state------------------
 
-            If (alarms.WeatherAdvisoryAlarmState And 2) > 0 Then
+            If (alarms.WeatherAdvisoryAlarmState And WEATHER_ALARMS_STATE.ALARM_WEATHER_ADVISORY) > 0 Then
                 UpdateAdvisoryAlarm(Color.Red)
             End If
 
-            If (alarms.RainAlarmState And 3) > 0 Then
+            If (alarms.RainAlarmState And WEATHER_ALARMS_STATE.ALARM_RAIN) > 0 Then
                 UpdateRainAlarm(Color.Red)
             End If
 
-            If (alarms.InsideTempAlarmState And 3) > 0 Then
+            If (alarms.InsideTempAlarmState And WEATHER_ALARMS_STATE.ALARM_INSIDE_TEMP) > 0 Then
                 UpdateInsideTempAlarm(Color.Red)
             End If
 
-            If (alarms.OutsideTempAlarmState And 12) > 0 Then
+            If (alarms.OutsideTempAlarmState And WEATHER_ALARMS_STATE.ALARM_OUTSIDE_TEMP) > 0 Then
                 UpdateOutsideTempAlarm(Color.Red)
             End If
 
-            If (alarms.WindAlarmState And 3) > 0 Or (alarms.WindAlarmState And 4) > 0 Then
+            If (alarms.WindAlarmState And WEATHER_ALARMS_STATE.ALARM_WINDSPEED) > 0 Or (alarms.WindAlarmState And WEATHER_ALARMS_STATE.ALARM_WIND_DIRECTION) > 0 Then
                 UpdateWindAlarm(Color.Red)
             End If
 
