@@ -38,12 +38,12 @@ Public Class WeatherConnector
                 Try
                     ' CStr gives the decimal digits of the enum value and Transact reads them
                     ' as hex, so a value of 6 is sent as &H06 but a value of 12 as &H12.
-                    Dim strData() As Byte = Transact(CStr(iCommand))
+                    Dim bytReturn() As Byte = Transact(CStr(iCommand))
                     ' This is a one-byte read. A timeout or any other exception is swallowed
                     ' and reported as "0", which SendCommand treats as not yet in sync.
-                    If strData(0) = GOOD_ACK Then
+                    If bytReturn(0) = GOOD_ACK Then
                         ' Hex(2) is "2", so CShort of the returned string equals GOOD_ACK.
-                        strReturn(0) = Hex(strData(0))
+                        strReturn(0) = Hex(bytReturn(0))
                         Return strReturn
                     End If
                 Catch ex As Exception
@@ -935,9 +935,9 @@ Public Class WeatherConnector
     ''' </summary>
     Private Function Transact(ByRef StringByte As String, Optional ByVal iNumBytes As Integer = 0) As Byte()
         Dim byteValue As Byte
-        Dim strReturn() As Byte = {0}
+        Dim bytReturn() As Byte = {0}
         Dim iIterations As Short
-        Array.Resize(strReturn, 0)
+        Array.Resize(bytReturn, 0)
 
         If Not iNumBytes = 0 Then
             iNumBytes = iNumBytes + 2
@@ -955,18 +955,18 @@ Public Class WeatherConnector
             ' And binds tighter than Or, so this keeps the single byte of a one-byte read, or
             ' bytes 2 to n + 1 of a longer read.
             If iNumBytes = 1 Or iIterations > 1 And iIterations < iNumBytes Then
-                ReDim Preserve strReturn((strReturn.Length))
-                strReturn(strReturn.Length - 1) = byteValue
+                ReDim Preserve bytReturn((bytReturn.Length))
+                bytReturn(bytReturn.Length - 1) = byteValue
             End If
         Next
-        Return strReturn
+        Return bytReturn
     End Function
     ''' <summary>
     ''' Returns the hex text of base + 4 × value, e.g. ("82", 3) gives "8E".
     ''' </summary>
-    Private Function NibbleEncode(ByRef iValue As Short, ByRef iBase As String) As String
-        iBase = "&H" & iBase
-        NibbleEncode = Hex(CDbl(iBase) + 4 * iValue)
+    Private Function NibbleEncode(ByRef iValue As Short, ByRef strBase As String) As String
+        strBase = "&H" & strBase
+        NibbleEncode = Hex(CDbl(strBase) + 4 * iValue)
     End Function
 
     ''' <summary>
@@ -981,8 +981,8 @@ Public Class WeatherConnector
         BinaryDataCoding = Replace(BinaryDataCoding, ".", "")
     End Function
 
-    Private Function CelsiusToFahrenheit(ByRef iCelsius As String) As Single
-        CelsiusToFahrenheit = FormatNumber(CDbl(iCelsius) * 1.8 + 32, 2, TriState.True, TriState.False, TriState.UseDefault)
+    Private Function CelsiusToFahrenheit(ByRef strCelsius As String) As Single
+        CelsiusToFahrenheit = FormatNumber(CDbl(strCelsius) * 1.8 + 32, 2, TriState.True, TriState.False, TriState.UseDefault)
     End Function
 
     Private Function ConvertDirection(ByRef StringByte As String) As Single
