@@ -188,13 +188,13 @@ Public Class WeatherConnector
                 Now() & "," & _
                 strData(3) & "/" & strData(2) & "/" & Now.Year.ToString.Substring(0, 2) & strData(4) & " " & strData(1) & ":" & strData(0) & "," & _
                 strData(8) & "/" & strData(7) & "/" & Now.Year.ToString.Substring(0, 2) & strData(9) & " " & strData(6) & ":" & strData(5) & "," & _
-                CStr(1)
+                "1"
                 strData = Split(strTemp, ",")
                 Try
                     Dim dtmCheck = CType(strData(1), Date)
                     dtmCheck = CType(strData(2), Date)
                 Catch ex As Exception
-                    strData(3) = 0.ToString
+                    strData(3) = "0"
                     'if the start time is invalid, then set valid flag false
                 End Try
                 Return strData
@@ -492,15 +492,13 @@ Public Class WeatherConnector
 
     Public ReadOnly Property WeatherTime() As Date
         Get
-            Dim strReturn As String = WeatherCommand(WEATHER_COMMAND.COMMAND_TIME)(0)
-            Return CType(strReturn, Date)
+            Return CType(WeatherCommand(WEATHER_COMMAND.COMMAND_TIME)(0), Date)
         End Get
     End Property
     Public ReadOnly Property WeatherDateTime() As Date
         Get
             ' The string is converted with the current culture's date order.
-            Dim strReturn As String = WeatherCommand(WEATHER_COMMAND.COMMAND_DATETIME)(0)
-            Return CType(strReturn, Date)
+            Return CType(WeatherCommand(WEATHER_COMMAND.COMMAND_DATETIME)(0), Date)
         End Get
     End Property
 
